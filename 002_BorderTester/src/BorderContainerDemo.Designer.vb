@@ -96,7 +96,7 @@ Partial Class BorderContainerDemo
         Me.DemoBorder.AutoSize = False
         Me.DemoBorder.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowOnly
         Me.DemoBorder.BackColor = System.Drawing.Color.White
-        Me.DemoBorder.BorderDetails.bgGradientMode = BorderContainer.BorderDetailClass.GradientModeType.DownwardDiagonal
+        Me.DemoBorder.BorderDetails.bgGradientMode = BorderContainer.BorderDetailClass.GradientModeType.ForwardDiagonal
         Me.DemoBorder.BorderDetails.bgGradientPercentage = 75.0!
         Me.DemoBorder.BorderDetails.BorderLines.InnerPanelShowAll = False
         Me.DemoBorder.BorderDetails.BorderLines.InnerPanelShowBottom = False
@@ -155,7 +155,7 @@ Partial Class BorderContainerDemo
         Me.bc.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowOnly
         Me.bc.BackColor = System.Drawing.Color.White
         Me.bc.BorderDetails.bgColorCenter = "205, 214, 231"
-        Me.bc.BorderDetails.bgGradientMode = BorderContainer.BorderDetailClass.GradientModeType.DownwardDiagonal
+        Me.bc.BorderDetails.bgGradientMode = BorderContainer.BorderDetailClass.GradientModeType.ForwardDiagonal
         Me.bc.BorderDetails.bgGradientPercentage = 75.0!
         Me.bc.BorderDetails.HeaderDetails.ActivationMenu.Name = ""
         Me.bc.BorderDetails.HeaderDetails.bgColorBegin = "227,239,255"
@@ -205,7 +205,7 @@ Partial Class BorderContainerDemo
         Me.BottomBorder.AutoSize = False
         Me.BottomBorder.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowOnly
         Me.BottomBorder.BackColor = System.Drawing.Color.White
-        Me.BottomBorder.BorderDetails.bgGradientMode = BorderContainer.BorderDetailClass.GradientModeType.DownwardDiagonal
+        Me.BottomBorder.BorderDetails.bgGradientMode = BorderContainer.BorderDetailClass.GradientModeType.ForwardDiagonal
         Me.BottomBorder.BorderDetails.bgGradientPercentage = 75.0!
         Me.BottomBorder.BorderDetails.BorderLines.InnerPanelShowAll = False
         Me.BottomBorder.BorderDetails.BorderLines.InnerPanelShowLeft = False
@@ -317,7 +317,7 @@ Partial Class BorderContainerDemo
         Me.bcEvents.AutoSize = False
         Me.bcEvents.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowOnly
         Me.bcEvents.BackColor = System.Drawing.Color.White
-        Me.bcEvents.BorderDetails.bgGradientMode = BorderContainer.BorderDetailClass.GradientModeType.DownwardDiagonal
+        Me.bcEvents.BorderDetails.bgGradientMode = BorderContainer.BorderDetailClass.GradientModeType.ForwardDiagonal
         Me.bcEvents.BorderDetails.bgGradientPercentage = 75.0!
         Me.bcEvents.BorderDetails.BorderLines.ShowAllOutlines = False
         Me.bcEvents.BorderDetails.BorderLines.ShowBottomOutLine = False

@@ -196,7 +196,7 @@ Public Class BorderContainerDemo
         Select Case SizeType
             ' The neighbouring panels draw a left line only while PropsBorder is expanded.
             ' PropsBorder shows its inner bottom line only when collapsed.
-            Case BorderContainer.BorderContainer.ResizeType.Expanded
+            Case BorderContainer.BorderContainer.ResizeType.Opened
                 With Me.DemoBorder.BorderDetails.BorderLines
                     .InnerPanelShowLeft = True
                     .ShowLeftOutLine = True
@@ -209,7 +209,7 @@ Public Class BorderContainerDemo
                     .InnerPanelShowBottom = False
                 End With
 
-            Case BorderContainer.BorderContainer.ResizeType.Collapsed
+            Case BorderContainer.BorderContainer.ResizeType.Closed
                 With Me.DemoBorder.BorderDetails.BorderLines
                     .InnerPanelShowLeft = False
                     .ShowLeftOutLine = False
@@ -229,12 +229,12 @@ Public Class BorderContainerDemo
 
     Private Sub BottomBorder_Resized(ByVal SizeType As BorderContainer.BorderContainer.ResizeType) Handles BottomBorder.Resized
         Select Case SizeType
-            Case BorderContainer.BorderContainer.ResizeType.Expanded
+            Case BorderContainer.BorderContainer.ResizeType.Opened
                 With Me.BottomBorder.BorderDetails.BorderLines
                     .ShowLeftOutLine = True
                 End With
 
-            Case BorderContainer.BorderContainer.ResizeType.Collapsed
+            Case BorderContainer.BorderContainer.ResizeType.Closed
 
                 With Me.BottomBorder.BorderDetails.BorderLines
                     .ShowLeftOutLine = False
