@@ -56,8 +56,9 @@ Public Class SideNavButton
     End Property
 
     ''' <summary>
-    ''' The icon is centred 4 px from the top, and the text runs downwards below it. A line at the
-    ''' bottom edge separates one button from the next.
+    ''' The icon is centred 4 px from the top, and the text runs downwards below it, drawn in a
+    ''' frame turned 90 degrees (glyph tops to the right). A line at the bottom edge separates one
+    ''' button from the next.
     ''' </summary>
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(e)
@@ -71,11 +72,14 @@ Public Class SideNavButton
 
         If _AntiAliasText Then e.Graphics.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
 
-        Dim ts As New StringFormat(StringFormatFlags.DirectionVertical Or StringFormatFlags.NoWrap)
+        Dim ts As New StringFormat(StringFormatFlags.NoWrap)
         ts.Trimming = StringTrimming.EllipsisCharacter
         ts.LineAlignment = StringAlignment.Center
         Dim tb As New SolidBrush(Me.ForeColor)
-        e.Graphics.DrawString(_ButtonText, Me.Font, tb, New RectangleF(0, TextTop, Me.Width, Me.Height - TextTop), ts)
+        e.Graphics.TranslateTransform(Me.Width, TextTop)
+        e.Graphics.RotateTransform(90)
+        e.Graphics.DrawString(_ButtonText, Me.Font, tb, New RectangleF(0, 0, Me.Height - TextTop, Me.Width), ts)
+        e.Graphics.ResetTransform()
         e.Graphics.DrawLine(SystemPens.ControlDark, 0, Me.Height - 1, Me.Width, Me.Height - 1)
         tb.Dispose()
         ts.Dispose()
