@@ -70,7 +70,7 @@ Public Class ColorEditor
         Dim height As Integer = e.Bounds.Height - 1
 
         Dim RectBrush As New SolidBrush(_myColor)
-        e.Graphics.FillRectangle(RectBrush, 1, 1, width, height)
+        e.Graphics.FillRectangle(RectBrush, e.Bounds.X + 1, e.Bounds.Y + 1, width, height)
     End Sub
 
 End Class
