@@ -1421,6 +1421,12 @@ Partial Public Class BorderContainer
             Me.Invalidate()
             btmp = Nothing
         Else
+            ' Reopening restores the last open bounds, while the state is still Closed. Paint
+            ' copies Bounds into OpenRectangle only while the control is not Closed, and showing
+            ' the panel and children below can paint at once (Mono does), so the collapsed header
+            ' strip never overwrites it.
+            Me.Bounds = OpenRectangle
+
             _CollapseToggle = False
             _HideState = ResizeType.Opened
             _HidePosition = ResizePosition.Horizontal
@@ -1428,10 +1434,6 @@ Partial Public Class BorderContainer
 
             _bcCollapsePanel.Visible = False
             SetChildControlVisible(True)
-
-            ' Reopening restores the last open bounds. Paint copies Bounds into OpenRectangle only
-            ' while the control is not Closed, so the collapsed header strip never overwrites it.
-            Me.Bounds = OpenRectangle
         End If
         RaiseEvent Resized(_HideState)
     End Sub
