@@ -544,8 +544,9 @@ Partial Public Class BorderContainer
         SetRounds()
 
         ' A zero header height forces DisplayHeader off, so layout and painting treat the control
-        ' as headerless.
-        If _BorderDetails.HeaderDetails.HeaderHeight = 0 Then _BorderDetails.DisplayHeader = False
+        ' as headerless. It is assigned only while still on, because the assignment raises
+        ' BorderDetailsChanged, which runs this again.
+        If _BorderDetails.HeaderDetails.HeaderHeight = 0 And _BorderDetails.DisplayHeader Then _BorderDetails.DisplayHeader = False
 
         _BorderPen = New Pen(ColorUtilities.GetColor(_BorderDetails.BorderColor))
 
