@@ -20,8 +20,6 @@ Public MustInherit Class PropertyEditorBase
 
     Public Overrides Function EditValue(ByVal context As ITypeDescriptorContext, ByVal provider As IServiceProvider, ByVal value As Object) As Object
         Dim EditorService As IWindowsFormsEditorService = CType(provider.GetService(GetType(IWindowsFormsEditorService)), IWindowsFormsEditorService)
-        If EditorService Is Nothing Then Return value
-
         Dim PropertyName As String = context.PropertyDescriptor.Name
         Dim EditControl As Control = GetEditControl(PropertyName, value)
         If TypeOf EditControl Is Form Then
