@@ -50,6 +50,7 @@ Public Class ContainerTests
             End If
             Assert.False(shown.Visible)
             Assert.False(hidden.Visible)
+            bc.ToggleBorderState(BorderContainer.BorderContainer.ResizeType.Closed)
 
             bc.ToggleBorderState()
             Application.DoEvents()
@@ -85,6 +86,36 @@ Public Class ContainerTests
             Assert.Equal("Set as Text", bf.BorderDetails.HeaderDetails.Text)
             bf.BorderDetails.HeaderDetails.Text = "Set in the header"
             Assert.Equal("Set in the header", bf.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub WithoutHeader_TheInnerPanelsArePaintedAndTheHeaderButtonsHidden()
+        Dim bc As New BorderContainer.BorderContainer
+        bc.Size = New Size(300, 200)
+        bc.BorderDetails.DisplayHeader = False
+        Using f As Form = ShowInForm(bc), shot As New Bitmap(300, 200)
+            bc.DrawToBitmap(shot, New Rectangle(0, 0, 300, 200))
+            Assert.Equal(Color.FromArgb(175, 210, 255).ToArgb(), shot.GetPixel(2, 100).ToArgb())
+        End Using
+
+        Using bf As New BorderForm
+            bf.BorderDetails.InnerBorderWidth = 4
+            bf.BorderDetails.BorderLines.InnerPanelShowAll = True
+            bf.BorderDetails.HeaderDetails.ShowMin = True
+            bf.BorderDetails.HeaderDetails.ShowMax = True
+            bf.Size = New Size(300, 200)
+            bf.Show()
+            Application.DoEvents()
+            Assert.True(bf.Controls("_bcMax").Visible)
+            bf.BorderDetails.DisplayHeader = False
+            Using shot As New Bitmap(300, 200)
+                bf.DrawToBitmap(shot, New Rectangle(0, 0, 300, 200))
+                Assert.Equal(Color.FromArgb(175, 210, 255).ToArgb(), shot.GetPixel(150, 3).ToArgb())
+                Assert.Equal(Color.FromArgb(175, 210, 255).ToArgb(), shot.GetPixel(2, 100).ToArgb())
+            End Using
+            Assert.False(bf.Controls("_bcMin").Visible)
+            Assert.False(bf.Controls("_bcMax").Visible)
         End Using
     End Sub
 

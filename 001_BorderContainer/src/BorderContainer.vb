@@ -1,4 +1,4 @@
-Imports System.ComponentModel
+﻿Imports System.ComponentModel
 
 <System.Serializable()> _
 <Drawing.ToolboxBitmap(GetType(Panel))> _
@@ -548,6 +548,7 @@ Partial Public Class BorderContainer
         ' BorderDetailsChanged, which runs this again.
         If _BorderDetails.HeaderDetails.HeaderHeight = 0 And _BorderDetails.DisplayHeader Then _BorderDetails.DisplayHeader = False
 
+        If _BorderPen IsNot Nothing Then _BorderPen.Dispose()
         _BorderPen = New Pen(ColorUtilities.GetColor(_BorderDetails.BorderColor))
 
         _HeaderColorBegin = ColorUtilities.GetColor(_BorderDetails.HeaderDetails.bgColorBegin)
@@ -672,6 +673,9 @@ Partial Public Class BorderContainer
         End If
 
         PaintClientArea(e)
+        ' With no header, the bands are filled here instead, after the client area, which covers
+        ' the top band's rows.
+        If Not _BorderDetails.DisplayHeader Then PaintResizeBorder(e)
 
         If _BorderDetails.BorderLines.InnerBorder And _BorderDetails.InnerBorderWidth > 0 Then
             PaintInnerBorder(e)
@@ -834,7 +838,9 @@ Partial Public Class BorderContainer
                 lgb.Dispose()
                 lgb = Nothing
             Else
-                e.Graphics.FillRectangle(New SolidBrush(_BGColorEnd), cp)
+                Dim sb As New SolidBrush(_BGColorEnd)
+                e.Graphics.FillRectangle(sb, cp)
+                sb.Dispose() : sb = Nothing
             End If
         End If
     End Sub
@@ -890,7 +896,9 @@ Partial Public Class BorderContainer
             End If
             hb = Nothing
         Else
-            e.Graphics.FillRectangle(New SolidBrush(_HeaderColorEnd), hb)
+            Dim sb As New SolidBrush(_HeaderColorEnd)
+            e.Graphics.FillRectangle(sb, hb)
+            sb.Dispose() : sb = Nothing
         End If
         hb = Nothing
     End Sub
@@ -1362,13 +1370,15 @@ Partial Public Class BorderContainer
     ''' Opened forces that state: the Select below first sets _HideState to the opposite value so
     ''' the If that follows lands in the wanted branch. For example, SetState = Closed sets
     ''' _HideState to Opened, and the first branch then closes the control. CurrentState's setter
-    ''' depends on this, since it has already stored the new value before it calls here.
+    ''' depends on this, since it has already stored the new value before it calls here. Closed
+    ''' while already collapsed does nothing, so the hidden children are not recorded as hidden.
     ''' </summary>
     Public Sub ToggleBorderState(Optional ByVal SetState As ResizeType = ResizeType.NotCollapsable, Optional ByVal SomeText As String = "")
         If SomeText <> "" Then _BorderDetails.HeaderDetails.Text = SomeText
 
         Select Case SetState
             Case ResizeType.Closed
+                If _CollapseToggle Then Exit Sub
                 _HideState = ResizeType.Opened
             Case ResizeType.Opened
                 _HideState = ResizeType.Closed
@@ -1986,7 +1996,9 @@ Partial Public Class BorderContainer
     Private Sub RubberLeftPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
         Dim br As RectangleF = Nothing
 
-        e.Graphics.Clip = New Region(New Rectangle(0, 0, Screen.PrimaryScreen.Bounds.Width, Screen.PrimaryScreen.Bounds.Height))
+        Dim rg As New Region(New Rectangle(0, 0, Screen.PrimaryScreen.Bounds.Width, Screen.PrimaryScreen.Bounds.Height))
+        e.Graphics.Clip = rg
+        rg.Dispose() : rg = Nothing
         br.X = 0
         br.Y = 0
         br.Height = _RubberLeft.Height

@@ -403,6 +403,7 @@ Public Class BorderForm
         If Text <> BorderDetails.HeaderDetails.Text Then
             Text = BorderDetails.HeaderDetails.Text
         End If
+        If _BorderPen IsNot Nothing Then _BorderPen.Dispose()
         _BorderPen = New Pen(ColorUtilities.GetColor(_BorderDetails.BorderColor))
         _HeaderColorBegin = ColorUtilities.GetColor(_BorderDetails.HeaderDetails.bgColorBegin)
         _HeaderColorCenter = ColorUtilities.GetColor(_BorderDetails.HeaderDetails.bgColorCenter)
@@ -463,12 +464,17 @@ Public Class BorderForm
         Else
             _bcClose.Visible = False
             _bcActivation.Visible = False
+            _bcMin.Visible = False
+            _bcMax.Visible = False
             ' With no header, the inner lines start below the top panel and top outline, so
             ' _PHeadHeight stands for their combined height instead.
             _PHeadHeight = _BorderDetails.InnerBorderWidth
             If _BorderDetails.BorderLines.ShowTopOutLine Then _PHeadHeight += 1
         End If
         PaintClientArea(e)
+        ' With no header, the panels are filled here instead, after the client area, which covers
+        ' the top panel's rows.
+        If _BorderDetails.DisplayHeader = False Then PaintResizeBorder(e)
         ' A full inner border includes the separator. Without one, the separator is drawn alone,
         ' and only under a header.
         If _BorderDetails.BorderLines.InnerBorder = True And _
@@ -568,14 +574,18 @@ Public Class BorderForm
             brush.Dispose()
             brush = Nothing
         Else
-            e.Graphics.FillRectangle(New SolidBrush(_BGColorEnd), NewRect)
+            Dim brush As New SolidBrush(_BGColorEnd)
+            e.Graphics.FillRectangle(brush, NewRect)
+            brush.Dispose()
         End If
     End Sub
 
     Private Sub PaintHeaderBackground(ByVal e As PaintEventArgs)
         Dim NewRect As New Rectangle(0, 0, Me.Bounds.Width, _PHeadHeight)
         If _BorderDetails.HeaderDetails.bgGradientMode = bfHeaderDetClass.GradientModeType.None Then
-            e.Graphics.FillRectangle(New SolidBrush(_HeaderColorEnd), NewRect)
+            Dim brush As New SolidBrush(_HeaderColorEnd)
+            e.Graphics.FillRectangle(brush, NewRect)
+            brush.Dispose()
         Else
             ' The LinearGradientBrush constructor throws on a rectangle with zero width or height,
             ' so a zero header height skips the gradient fill.
@@ -716,9 +726,10 @@ Public Class BorderForm
 
     Private Sub PaintControlBox()
         If ControlBox = True Then
+            ' Max is placed before min, because min reads max's visibility to place itself.
             PaintCloseButton()
-            PaintMinButton()
             PaintMaxButton()
+            PaintMinButton()
         Else
             ' With the control box off, buttons shown by an earlier paint are hidden here.
             If _bcMin.Visible Then _bcMin.Visible = False
