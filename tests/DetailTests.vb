@@ -30,6 +30,9 @@ Public Class DetailTests
         Dim header As New HeaderDetailClass
         header.ForegroundColor = ""
         Assert.Equal("21,66,139", header.ForegroundColor)
+        header.bgColorBegin = "1, 2, 3"
+        header.bgColorBegin = Nothing
+        Assert.Equal("227, 239, 255", header.bgColorBegin)
         Dim formBorder As New bfBorderDetClass
         formBorder.bgColorEnd = ""
         Assert.Equal("237, 240, 245", formBorder.bgColorEnd)
@@ -72,32 +75,67 @@ Public Class DetailTests
     End Sub
 
     <Fact>
-    Sub BorderDetailConverters_ShowEllipsisAndCopyTheRememberedInstance()
+    Sub BorderDetailConverters_ShowEllipsisAndCopyTheGivenInstance()
         Dim converter As TypeConverter = NewConverterFor(GetType(BorderDetailClass))
-        Assert.Throws(Of ArgumentException)(Sub() converter.ConvertFrom(New BorderDetailClass))
         Dim source As New BorderDetailClass With {.BorderColor = "1, 2, 3", .InnerBorderWidth = 5}
-        Assert.Equal("(...)", converter.ConvertTo(source, GetType(String)))
-        Dim copy As BorderDetailClass = CType(converter.ConvertFrom(New BorderDetailClass), BorderDetailClass)
+        source.HeaderDetails.Text = "Copied header"
+        source.BorderLines.ShowTopOutLine = False
+        Dim copy As BorderDetailClass = CType(converter.ConvertFrom(source), BorderDetailClass)
         Assert.NotSame(source, copy)
         Assert.Equal("1, 2, 3", copy.BorderColor)
         Assert.Equal(5, copy.InnerBorderWidth)
+        Assert.Equal("Copied header", copy.HeaderDetails.Text)
+        Assert.False(copy.BorderLines.ShowTopOutLine)
+        Assert.Equal("(...)", converter.ConvertTo(New BorderDetailClass, GetType(String)))
+        Assert.Equal("1, 2, 3", CType(converter.ConvertFrom(source), BorderDetailClass).BorderColor)
 
         converter = NewConverterFor(GetType(bfBorderDetClass))
-        Assert.Throws(Of ArgumentException)(Sub() converter.ConvertFrom(New bfBorderDetClass))
         Dim formSource As New bfBorderDetClass With {.bgColorBegin = "4, 5, 6"}
-        Assert.Equal("(...)", converter.ConvertTo(formSource, GetType(String)))
-        Assert.Equal("4, 5, 6", CType(converter.ConvertFrom(New bfBorderDetClass), bfBorderDetClass).bgColorBegin)
+        formSource.HeaderDetails.ShowMin = True
+        Assert.Equal("(...)", converter.ConvertTo(New bfBorderDetClass, GetType(String)))
+        Dim formCopy As bfBorderDetClass = CType(converter.ConvertFrom(formSource), bfBorderDetClass)
+        Assert.Equal("4, 5, 6", formCopy.bgColorBegin)
+        Assert.True(formCopy.HeaderDetails.ShowMin)
+
+        converter = NewConverterFor(GetType(BorderLinesClass))
+        Assert.Equal("(...)", converter.ConvertToString(New BorderLinesClass))
+        Dim lines As New BorderLinesClass With {.ShowLeftOutLine = False}
+        Assert.False(CType(converter.ConvertFrom(lines), BorderLinesClass).ShowLeftOutLine)
     End Sub
 
     <Fact>
-    Sub HeaderConverter_CopiesHeightBeforeRoundSize()
+    Sub HeaderConverters_CopyEverySettingOfTheGivenHeader()
         Dim converter As TypeConverter = NewConverterFor(GetType(HeaderDetailClass))
-        Dim source As New HeaderDetailClass With {.HeaderHeight = 40}
+        Assert.Equal("(...)", converter.ConvertToString(New HeaderDetailClass))
+        Dim source As New HeaderDetailClass With {.HeaderHeight = 40, .bgGradientMode = HeaderDetailClass.GradientModeType.None, .bgGradientPercentage = 30}
         source.RoundSize = 30
-        converter.ConvertTo(source, GetType(String))
-        Dim copy As HeaderDetailClass = CType(converter.ConvertFrom(New HeaderDetailClass), HeaderDetailClass)
+        Dim copy As HeaderDetailClass = CType(converter.ConvertFrom(source), HeaderDetailClass)
         Assert.Equal(30, copy.RoundSize)
         Assert.True(copy.RoundedCorners)
+        Assert.Equal(HeaderDetailClass.GradientModeType.None, copy.bgGradientMode)
+        Assert.Equal(30.0F, copy.bgGradientPercentage)
+        Assert.Same(source.ActivationMenu, copy.ActivationMenu)
+        Dim squared As New HeaderDetailClass With {.RoundedCorners = True}
+        squared.RoundedCorners = False
+        Assert.False(CType(converter.ConvertFrom(squared), HeaderDetailClass).RoundedCorners)
+
+        converter = NewConverterFor(GetType(bfHeaderDetClass))
+        Dim formSource As New bfHeaderDetClass With {.Text = "Form header", .bgGradientMode = bfHeaderDetClass.GradientModeType.Horizontal, .bgGradientPercentage = 40}
+        converter.ConvertTo(New bfHeaderDetClass, GetType(String))
+        Dim formCopy As bfHeaderDetClass = CType(converter.ConvertFrom(formSource), bfHeaderDetClass)
+        Assert.Equal("Form header", formCopy.Text)
+        Assert.Equal(bfHeaderDetClass.GradientModeType.Horizontal, formCopy.bgGradientMode)
+        Assert.Equal(40.0F, formCopy.bgGradientPercentage)
+        Assert.Same(formSource.ActivationMenu, formCopy.ActivationMenu)
+    End Sub
+
+    <Fact>
+    Sub FreshHeaders_HoldTheirDeclaredDefaults()
+        For Each header As Object In {New HeaderDetailClass, New bfHeaderDetClass}
+            For Each name As String In {"HeaderHeight", "bgColorBegin", "bgColorCenter", "bgColorEnd"}
+                Assert.False(TypeDescriptor.GetProperties(header)(name).ShouldSerializeValue(header), name)
+            Next
+        Next
     End Sub
 
     <Fact>

@@ -240,15 +240,13 @@ Friend Class BorderDetailConverter
 
 
     Public Overloads Overrides Function ConvertFrom(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object) As Object
-        ' As in the header converter, the copy reads _myBorder, which is set only in ConvertTo,
-        ' and not value. Before ConvertTo has run it is Nothing, and the failure becomes the
-        ' ArgumentException below.
+        ' The copy is made from value, the instance given, whatever ConvertTo last saw.
         If TypeOf value Is BorderDetailClass Then
+            _myBorder = CType(value, BorderDetailClass)
             Try
-                ' Only the eight scalar settings are copied; the copy's HeaderDetails and
-                ' BorderLines are the new instances from its field initializers. The new object
-                ' has no handlers yet, so the BorderDetailsChanged events raised by these setters
-                ' reach nobody.
+                ' HeaderDetails and BorderLines are copied through their own converters, so the
+                ' copy holds new instances with the same settings. The new object has no handlers
+                ' yet, so the BorderDetailsChanged events raised by these setters reach nobody.
                 Dim newBrdr As New BorderDetailClass
 
                 newBrdr.BorderColor = _myBorder.BorderColor
@@ -261,6 +259,8 @@ Friend Class BorderDetailConverter
                 newBrdr.bgColorBegin = _myBorder.bgColorBegin
                 newBrdr.bgColorCenter = _myBorder.bgColorCenter
                 newBrdr.bgColorEnd = _myBorder.bgColorEnd
+                newBrdr.HeaderDetails = TypeDescriptor.GetConverter(GetType(HeaderDetailClass)).ConvertFrom(_myBorder.HeaderDetails)
+                newBrdr.BorderLines = TypeDescriptor.GetConverter(GetType(BorderLinesClass)).ConvertFrom(_myBorder.BorderLines)
 
                 Return newBrdr
             Catch e As Exception
@@ -279,6 +279,7 @@ Friend Class BorderDetailConverter
             ' "(...)" is the collapsed-row text; the settings show as expandable child rows.
             Return "(...)"
         End If
+        If destinationType Is GetType(BorderDetailClass) AndAlso TypeOf value Is BorderDetailClass Then Return value
         Return MyBase.ConvertTo(context, culture, value, destinationType)
     End Function
 

@@ -8,8 +8,8 @@ Friend Class BorderLinesConverter
     Inherits ExpandableObjectConverter
 
     ''' <summary>
-    ''' ConvertTo sets this field and ConvertFrom reads it. ConvertFrom copies from this last
-    ''' remembered instance, not from its own argument.
+    ''' ConvertTo remembers the instance it shows here. ConvertFrom first sets it to its own
+    ''' argument, so the copy is always made from the value given.
     ''' </summary>
     Private _myLines As BorderLinesClass
 
@@ -30,6 +30,7 @@ Friend Class BorderLinesConverter
 
     Public Overrides Function ConvertFrom(ByVal context As ITypeDescriptorContext, ByVal culture As CultureInfo, ByVal value As Object) As Object
         If TypeOf value Is BorderLinesClass Then
+            _myLines = CType(value, BorderLinesClass)
             Dim ctl As BorderLinesClass
             Try
 
@@ -61,10 +62,11 @@ Friend Class BorderLinesConverter
 
     Public Overrides Function ConvertTo(ByVal context As ITypeDescriptorContext, ByVal culture As CultureInfo, ByVal value As Object, ByVal destinationType As System.Type) As Object
         If (destinationType Is GetType(String)) AndAlso (TypeOf value Is BorderLinesClass) Then
-            ' The instance is remembered here for a later ConvertFrom.
+            ' "(...)" is the collapsed-row text; the flags show as expandable child rows.
             _myLines = CType(value, BorderLinesClass)
-            Return _myLines
+            Return "(...)"
         End If
+        If destinationType Is GetType(BorderLinesClass) AndAlso TypeOf value Is BorderLinesClass Then Return value
         Return MyBase.ConvertTo(context, culture, value, destinationType)
     End Function
 

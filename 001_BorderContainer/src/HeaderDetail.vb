@@ -23,9 +23,9 @@ Public Class HeaderDetailClass
     Private _hdText As String
     Private _hdAlignment As HeaderAlignmentType
 
-    Private _hd_BGColorBegin As String = "227,239,255"
-    Private _hd_BGColorCenter As String = "201,224,255"
-    Private _hd_BGColorEnd As String = "175,210,255"
+    Private _hd_BGColorBegin As String = "227, 239, 255"
+    Private _hd_BGColorCenter As String = "201, 224, 255"
+    Private _hd_BGColorEnd As String = "175, 210, 255"
     Private _hd_GradientMode As GradientModeType = GradientModeType.Vertical
     Private _hd_GradientPercent As Single
 
@@ -324,7 +324,7 @@ Public Class HeaderDetailClass
         Set(ByVal value As String)
             ' Comparison is against the stored string, so the same colour written with different
             ' spacing counts as a change.
-            If Not value.Equals(_hd_BGColorBegin) Then
+            If value <> _hd_BGColorBegin Then
                 ' An empty string restores the default colour instead of being stored.
                 If value <> "" Then _hd_BGColorBegin = value Else _hd_BGColorBegin = "227, 239, 255"
                 RaiseEvent HeaderDetailsChanged()
@@ -341,7 +341,7 @@ Public Class HeaderDetailClass
             Return _hd_BGColorCenter
         End Get
         Set(ByVal value As String)
-            If Not value.Equals(_hd_BGColorCenter) Then
+            If value <> _hd_BGColorCenter Then
                 If value <> "" Then _hd_BGColorCenter = value Else _hd_BGColorCenter = "201, 224, 255"
                 RaiseEvent HeaderDetailsChanged()
             End If
@@ -357,7 +357,7 @@ Public Class HeaderDetailClass
             Return _hd_BGColorEnd
         End Get
         Set(ByVal value As String)
-            If Not value.Equals(_hd_BGColorEnd) Then
+            If value <> _hd_BGColorEnd Then
                 If value <> "" Then _hd_BGColorEnd = value Else _hd_BGColorEnd = "175, 210, 255"
                 RaiseEvent HeaderDetailsChanged()
             End If
@@ -415,7 +415,7 @@ Public Class HeaderDetailClass
             Return _hd_ForegroundColor
         End Get
         Set(ByVal value As String)
-            If Not value.Equals(_hd_ForegroundColor) Then
+            If value <> _hd_ForegroundColor Then
                 If value <> "" Then _hd_ForegroundColor = value Else _hd_ForegroundColor = DEFAULT_FOREGROUND_COLOR
                 RaiseEvent HeaderDetailsChanged()
             End If
@@ -425,7 +425,7 @@ Public Class HeaderDetailClass
     ''' <summary>
     ''' Height (in pixels) of the Header
     ''' </summary>
-    <RefreshProperties(RefreshProperties.All), Description("Height (in pixels) of the Header"), DefaultValue(GetType(Integer), "20"), NotifyParentProperty(True)> _
+    <RefreshProperties(RefreshProperties.All), Description("Height (in pixels) of the Header"), DefaultValue(GetType(Integer), "24"), NotifyParentProperty(True)> _
     Public Property HeaderHeight() As Integer
         Get
             Return _hdHeight
@@ -451,8 +451,8 @@ Friend Class HeaderDetailConverter
     Inherits ExpandableObjectConverter
 
     ''' <summary>
-    ''' Holds the last instance passed to ConvertTo. ConvertFrom copies from this instance, not from
-    ''' the value it is given.
+    ''' Holds the last instance passed to ConvertTo. ConvertFrom first sets it to the value it is
+    ''' given, so the copy is always made from that value.
     ''' </summary>
     Private _myHeader As HeaderDetailClass
 
@@ -474,8 +474,8 @@ Friend Class HeaderDetailConverter
         ' Only HeaderDetailClass values are handled here. Everything else, strings included, is
         ' passed to the base converter.
         If TypeOf value Is HeaderDetailClass Then
-            ' Any failure while copying, including when no ConvertTo call has stored an instance
-            ' yet, is reported as an ArgumentException.
+            _myHeader = CType(value, HeaderDetailClass)
+            ' Any failure while copying is reported as an ArgumentException.
             Try
                 ' The copy goes through the public setters, so their clamping, empty-string
                 ' defaults and RoundSize range check all apply. The new object's events have no
@@ -487,6 +487,9 @@ Friend Class HeaderDetailConverter
                 newHeaderDetail.bgColorCenter = _myHeader.bgColorCenter
                 newHeaderDetail.bgColorEnd = _myHeader.bgColorEnd
                 newHeaderDetail.ForegroundColor = _myHeader.ForegroundColor
+                newHeaderDetail.bgGradientMode = _myHeader.bgGradientMode
+                newHeaderDetail.bgGradientPercentage = _myHeader.bgGradientPercentage
+                newHeaderDetail.ActivationMenu = _myHeader.ActivationMenu
                 ' Copied before RoundSize so the range check in RoundSize uses the copied height
                 ' rather than the default of 24.
                 newHeaderDetail.HeaderHeight = _myHeader.HeaderHeight
@@ -497,10 +500,10 @@ Friend Class HeaderDetailConverter
                 newHeaderDetail.ShowCollapse = _myHeader.ShowCollapse
                 newHeaderDetail.ButtonGap = _myHeader.ButtonGap
                 newHeaderDetail.ButtonOffset = _myHeader.ButtonOffset
-                newHeaderDetail.RoundedCorners = _myHeader.RoundedCorners
-                ' Copied after RoundedCorners so this value replaces the 6 that RoundedCorners may
-                ' have filled in, and sets the flag to match.
+                ' RoundSize goes first, since any positive size turns the flag on. RoundedCorners
+                ' then sets the flag as the source has it and keeps a copied positive size.
                 newHeaderDetail.RoundSize = _myHeader.RoundSize
+                newHeaderDetail.RoundedCorners = _myHeader.RoundedCorners
                 Return newHeaderDetail
             Catch ex As Exception
                 Throw New ArgumentException("CANNOT convert '" & value.ToString & "' to type HeaderDetailClass")
@@ -510,11 +513,13 @@ Friend Class HeaderDetailConverter
     End Function
 
     Public Overloads Overrides Function ConvertTo(ByVal context As ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object, ByVal destinationType As System.Type) As Object
-        ' Remembers the instance for a later ConvertFrom and returns the same object unchanged.
+        ' Remembers the instance and returns "(...)", the collapsed-row text; the settings show as
+        ' expandable child rows.
         If destinationType Is GetType(String) AndAlso TypeOf value Is HeaderDetailClass Then
             _myHeader = CType(value, HeaderDetailClass)
-            Return _myHeader
+            Return "(...)"
         End If
+        If destinationType Is GetType(HeaderDetailClass) AndAlso TypeOf value Is HeaderDetailClass Then Return value
         Return MyBase.ConvertTo(context, culture, value, destinationType)
     End Function
 

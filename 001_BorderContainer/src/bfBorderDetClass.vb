@@ -264,20 +264,19 @@ Friend Class bfBorderDetConverter
     End Function
 
     Public Overloads Overrides Function ConvertFrom(ByVal context As ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object) As Object
-        ' Fields are copied from the instance cached by the last ConvertTo, not from value. If
-        ' ConvertTo has not run on this converter, reading _myBorder fails and an
-        ' ArgumentException is thrown instead.
+        ' Fields are copied from value, the instance given, whatever ConvertTo last cached.
         If TypeOf value Is bfBorderDetClass Then
+            _myBorder = CType(value, bfBorderDetClass)
             Try
-                ' The copy starts with its own new HeaderDetails and BorderLines, because those
-                ' two are not copied below. Its setters raise BorderDetailsChanged, but nothing is
-                ' subscribed to a new instance yet.
+                ' HeaderDetails and BorderLines are copied through their own converters. The
+                ' setters raise BorderDetailsChanged, but nothing is subscribed to a new instance
+                ' yet.
                 Dim newBorder As bfBorderDetClass = New bfBorderDetClass
 
                 newBorder.BorderColor = _myBorder.BorderColor
                 newBorder.DisplayHeader = _myBorder.DisplayHeader
 
-                ' The cached width is always within 0 to 10, so this assignment never shows the
+                ' The source width is always within 0 to 10, so this assignment never shows the
                 ' message box.
                 newBorder.InnerBorderWidth = _myBorder.InnerBorderWidth
 
@@ -287,6 +286,8 @@ Friend Class bfBorderDetConverter
                 newBorder.bgColorBegin = _myBorder.bgColorBegin
                 newBorder.bgColorCenter = _myBorder.bgColorCenter
                 newBorder.bgColorEnd = _myBorder.bgColorEnd
+                newBorder.HeaderDetails = TypeDescriptor.GetConverter(GetType(bfHeaderDetClass)).ConvertFrom(_myBorder.HeaderDetails)
+                newBorder.BorderLines = TypeDescriptor.GetConverter(GetType(BorderLinesClass)).ConvertFrom(_myBorder.BorderLines)
 
                 Return newBorder
             Catch ex As Exception
@@ -297,13 +298,13 @@ Friend Class bfBorderDetConverter
     End Function
     Public Overloads Overrides Function ConvertTo(ByVal context As ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object, ByVal destinationType As System.Type) As Object
         If destinationType Is GetType(String) AndAlso TypeOf value Is bfBorderDetClass Then
-            ' The property grid calls ConvertTo with the current instance before any ConvertFrom,
-            ' so the instance is cached here as the source that ConvertFrom copies.
+            ' The instance is cached here; ConvertFrom replaces it with the value it copies.
             _myBorder = CType(value, bfBorderDetClass)
             ' This is the placeholder text shown in the grid row; the settings themselves appear
             ' through the expandable child rows.
             Return "(...)"
         End If
+        If destinationType Is GetType(bfBorderDetClass) AndAlso TypeOf value Is bfBorderDetClass Then Return value
         Return MyBase.ConvertTo(context, culture, value, destinationType)
     End Function
 

@@ -30,7 +30,7 @@ Public Class bfHeaderDetClass
 
     Private _hdText As String
     Private _hdAlignment As HeaderAlignmentType
-    Private _hd_BGColorBegin As String = "227,239,255"
+    Private _hd_BGColorBegin As String = "227, 239, 255"
     Private _hd_BGColorCenter As String = "201,224,255"
     Private _hd_BGColorEnd As String = "175,210,255"
     Private _hd_GradientMode As GradientModeType = GradientModeType.Vertical
@@ -230,7 +230,7 @@ Public Class bfHeaderDetClass
             ' Unlike the other color setters, an unchanged value raises no event here. An empty
             ' string restores the default written with spaces, "227, 239, 255", the same form
             ' DefaultValue lists.
-            If Not value.Equals(_hd_BGColorBegin) Then
+            If value <> _hd_BGColorBegin Then
                 If value <> "" Then
                     _hd_BGColorBegin = value
                 Else
@@ -342,7 +342,7 @@ Public Class bfHeaderDetClass
     End Property
 
     <Description("Height (in pixels) of the Header")> _
-    <DefaultValue(GetType(Int32), "20")> _
+    <DefaultValue(GetType(Int32), "24")> _
     <NotifyParentProperty(True)> _
     <RefreshPropertiesAttribute(RefreshProperties.All)> _
     Public Property HeaderHeight() As Integer
@@ -366,8 +366,8 @@ Friend Class bfHeaderDetConverter
     Dim _myHeader As bfHeaderDetClass
 
     Public Overloads Overrides Function CanConvertTo(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal destinationType As System.Type) As Boolean
-        ' Returning True for its own type lets the grid ask for a bfHeaderDetClass result;
-        ' ConvertTo itself only handles String and hands every other case to the base.
+        ' Returning True for its own type lets the grid ask for a bfHeaderDetClass result, which
+        ' ConvertTo gives back as it is.
         If destinationType Is GetType(bfHeaderDetClass) Then
             Return True
         End If
@@ -382,16 +382,12 @@ Friend Class bfHeaderDetConverter
     End Function
 
     Public Overloads Overrides Function ConvertFrom(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object) As Object
-        ' The copy is built from _myHeader, the header last passed to ConvertTo, and not from
-        ' value; value only has to be a bfHeaderDetClass. If ConvertTo has not run on this
-        ' converter yet, _myHeader is Nothing and the resulting exception comes back as the
-        ' ArgumentException below.
+        ' The copy is built from value, the header given, whatever ConvertTo last saw.
         If TypeOf value Is bfHeaderDetClass Then
+            _myHeader = CType(value, bfHeaderDetClass)
             Try
                 ' The new header has no handlers attached yet, so the HeaderDetailsChanged events
-                ' its setters raise here reach nobody. Gradient mode, gradient percentage and
-                ' ActivationMenu are not copied, so the copy keeps Vertical, 0 and its own new
-                ' ContextMenuStrip.
+                ' its setters raise here reach nobody. It shares the source's ActivationMenu.
                 Dim newHead As New bfHeaderDetClass
                 newHead.Text = _myHeader.Text
                 newHead.TextAlignment = _myHeader.TextAlignment
@@ -399,6 +395,9 @@ Friend Class bfHeaderDetConverter
                 newHead.bgColorCenter = _myHeader.bgColorCenter
                 newHead.bgColorEnd = _myHeader.bgColorEnd
                 newHead.ForegroundColor = _myHeader.ForegroundColor
+                newHead.bgGradientMode = _myHeader.bgGradientMode
+                newHead.bgGradientPercentage = _myHeader.bgGradientPercentage
+                newHead.ActivationMenu = _myHeader.ActivationMenu
                 newHead.HeaderHeight = _myHeader.HeaderHeight
                 newHead.AntiAliasText = _myHeader.AntiAliasText
                 newHead.ShowActivationMenu = _myHeader.ShowActivationMenu
@@ -428,6 +427,7 @@ Friend Class bfHeaderDetConverter
             ' child rows through ExpandableObjectConverter.
             Return "(...)"
         End If
+        If destinationType Is GetType(bfHeaderDetClass) AndAlso TypeOf value Is bfHeaderDetClass Then Return value
         Return MyBase.ConvertTo(context, culture, value, destinationType)
     End Function
 
