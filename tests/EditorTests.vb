@@ -74,6 +74,12 @@ Public Class EditorTests
             Assert.Equal(Color.FromArgb(200, 30, 60).ToArgb(), swatch.GetPixel(25, 19).ToArgb())
         End Using
 
+        Using swatch As New Bitmap(40, 30), g As Graphics = Graphics.FromImage(swatch)
+            Dim other As New ColorEditor
+            other.PaintValue(New System.Drawing.Design.PaintValueEventArgs(grid, "10, 20, 30", g, New Rectangle(20, 15, 10, 8)))
+            Assert.Equal(Color.FromArgb(10, 20, 30).ToArgb(), swatch.GetPixel(25, 19).ToArgb())
+        End Using
+
         grid.Result = DialogResult.Cancel
         Assert.Equal("175,210,255", editor.EditValue(grid, grid, "175,210,255"))
     End Sub

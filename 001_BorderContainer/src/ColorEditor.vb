@@ -63,14 +63,17 @@ Public Class ColorEditor
     End Function
 
     ''' <summary>
-    ''' The swatch paints the last color this editor saw, inset by one pixel from the bounds.
+    ''' The swatch paints the color of the value being painted, inset by one pixel from the
+    ''' bounds. Without a value it paints the last color this editor saw.
     ''' </summary>
     Public Overloads Overrides Sub PaintValue(ByVal e As System.Drawing.Design.PaintValueEventArgs)
         Dim width As Integer = e.Bounds.Width - 1
         Dim height As Integer = e.Bounds.Height - 1
 
-        Dim RectBrush As New SolidBrush(_myColor)
-        e.Graphics.FillRectangle(RectBrush, e.Bounds.X + 1, e.Bounds.Y + 1, width, height)
+        If e.Value IsNot Nothing Then _myColor = ColorUtilities.GetColor(e.Value.ToString)
+        Using RectBrush As New SolidBrush(_myColor)
+            e.Graphics.FillRectangle(RectBrush, e.Bounds.X + 1, e.Bounds.Y + 1, width, height)
+        End Using
     End Sub
 
 End Class
