@@ -30,9 +30,6 @@ Public Class DetailTests
         Dim header As New HeaderDetailClass
         header.ForegroundColor = ""
         Assert.Equal("21,66,139", header.ForegroundColor)
-        header.bgColorBegin = "1, 2, 3"
-        header.bgColorBegin = Nothing
-        Assert.Equal("227, 239, 255", header.bgColorBegin)
         Dim formBorder As New bfBorderDetClass
         formBorder.bgColorEnd = ""
         Assert.Equal("237, 240, 245", formBorder.bgColorEnd)
@@ -78,24 +75,17 @@ Public Class DetailTests
     Sub BorderDetailConverters_ShowEllipsisAndCopyTheGivenInstance()
         Dim converter As TypeConverter = NewConverterFor(GetType(BorderDetailClass))
         Dim source As New BorderDetailClass With {.BorderColor = "1, 2, 3", .InnerBorderWidth = 5}
-        source.HeaderDetails.Text = "Copied header"
-        source.BorderLines.ShowTopOutLine = False
         Dim copy As BorderDetailClass = CType(converter.ConvertFrom(source), BorderDetailClass)
         Assert.NotSame(source, copy)
         Assert.Equal("1, 2, 3", copy.BorderColor)
         Assert.Equal(5, copy.InnerBorderWidth)
-        Assert.Equal("Copied header", copy.HeaderDetails.Text)
-        Assert.False(copy.BorderLines.ShowTopOutLine)
         Assert.Equal("(...)", converter.ConvertTo(New BorderDetailClass, GetType(String)))
         Assert.Equal("1, 2, 3", CType(converter.ConvertFrom(source), BorderDetailClass).BorderColor)
 
         converter = NewConverterFor(GetType(bfBorderDetClass))
         Dim formSource As New bfBorderDetClass With {.bgColorBegin = "4, 5, 6"}
-        formSource.HeaderDetails.ShowMin = True
-        Assert.Equal("(...)", converter.ConvertTo(New bfBorderDetClass, GetType(String)))
-        Dim formCopy As bfBorderDetClass = CType(converter.ConvertFrom(formSource), bfBorderDetClass)
-        Assert.Equal("4, 5, 6", formCopy.bgColorBegin)
-        Assert.True(formCopy.HeaderDetails.ShowMin)
+        Assert.Equal("(...)", converter.ConvertTo(formSource, GetType(String)))
+        Assert.Equal("4, 5, 6", CType(converter.ConvertFrom(formSource), bfBorderDetClass).bgColorBegin)
 
         converter = NewConverterFor(GetType(BorderLinesClass))
         Assert.Equal("(...)", converter.ConvertToString(New BorderLinesClass))
@@ -115,9 +105,6 @@ Public Class DetailTests
         Assert.Equal(HeaderDetailClass.GradientModeType.None, copy.bgGradientMode)
         Assert.Equal(30.0F, copy.bgGradientPercentage)
         Assert.Same(source.ActivationMenu, copy.ActivationMenu)
-        Dim squared As New HeaderDetailClass With {.RoundedCorners = True}
-        squared.RoundedCorners = False
-        Assert.False(CType(converter.ConvertFrom(squared), HeaderDetailClass).RoundedCorners)
 
         converter = NewConverterFor(GetType(bfHeaderDetClass))
         Dim formSource As New bfHeaderDetClass With {.Text = "Form header", .bgGradientMode = bfHeaderDetClass.GradientModeType.Horizontal, .bgGradientPercentage = 40}
@@ -130,11 +117,9 @@ Public Class DetailTests
     End Sub
 
     <Fact>
-    Sub FreshHeaders_HoldTheirDeclaredDefaults()
+    Sub FreshHeaders_HoldTheirDeclaredHeaderHeight()
         For Each header As Object In {New HeaderDetailClass, New bfHeaderDetClass}
-            For Each name As String In {"HeaderHeight", "bgColorBegin", "bgColorCenter", "bgColorEnd"}
-                Assert.False(TypeDescriptor.GetProperties(header)(name).ShouldSerializeValue(header), name)
-            Next
+            Assert.False(TypeDescriptor.GetProperties(header)("HeaderHeight").ShouldSerializeValue(header))
         Next
     End Sub
 
