@@ -1,4 +1,4 @@
-﻿Imports System.ComponentModel
+Imports System.ComponentModel
 
 <System.Serializable()> _
 <Drawing.ToolboxBitmap(GetType(Panel))> _
