@@ -19,7 +19,7 @@ Public Class EditorTests
         Public OpenedWith As Color
 
         Public Function ShowDialog(ByVal dialog As Form) As DialogResult Implements IWindowsFormsEditorService.ShowDialog
-            Dim picker As cp = CType(dialog, cp)
+            Dim picker As ColorPicker = CType(dialog, ColorPicker)
             OpenedWith = picker.RGB
             picker.RGB = Pick
             picker.DialogResult = Result

@@ -9,7 +9,7 @@ Imports System.Windows.Forms
 Public Class ColorEditor
     Inherits PropertyEditorBase
 
-    Private WithEvents ColorPickerControl As cp
+    Private WithEvents ColorPickerControl As ColorPicker
     Private _myColor As Color
 
     ''' <summary>
@@ -19,7 +19,7 @@ Public Class ColorEditor
         ByVal PropertyName As String, ByVal CurrentValue As Object) _
         As Control
 
-        ColorPickerControl = New cp
+        ColorPickerControl = New ColorPicker
 
         Dim myColor As Color
         If Not CurrentValue Is Nothing Then

@@ -2,7 +2,7 @@
 ''' The colour picker that ColorEditor shows: red, green and blue from 0 to 255, a swatch of the
 ''' colour they make, and OK or Cancel, either of which closes it with that DialogResult.
 ''' </summary>
-Public Class cp
+Public Class ColorPicker
     Inherits Form
 
     Private _Red, _Green, _Blue As NumericUpDown
