@@ -470,7 +470,7 @@ Partial Public Class BorderContainer
     Protected Overrides Sub OnCreateControl()
 
         _RubberTop = New Panel
-        _RubberTop.Height = 4
+        _RubberTop.Height = _RubberSize
         _RubberTop.Width = 0
         _RubberTop.Visible = False
         Me.Parent.Controls.Add(_RubberTop)
@@ -479,7 +479,7 @@ Partial Public Class BorderContainer
 
         _RubberLeft = New Panel
         _RubberLeft.Height = 0
-        _RubberLeft.Width = 4
+        _RubberLeft.Width = _RubberSize
         _RubberLeft.Visible = False
         Me.Parent.Controls.Add(_RubberLeft)
         _RubberLeft.BringToFront()
@@ -487,14 +487,14 @@ Partial Public Class BorderContainer
 
         _RubberRight = New Panel
         _RubberRight.Height = 0
-        _RubberRight.Width = 4
+        _RubberRight.Width = _RubberSize
         _RubberRight.Visible = False
         Me.Parent.Controls.Add(_RubberRight)
         _RubberRight.BringToFront()
         AddHandler _RubberRight.Paint, AddressOf RubberRightPaint
 
         _RubberBottom = New Panel
-        _RubberBottom.Height = 4
+        _RubberBottom.Height = _RubberSize
         _RubberBottom.Width = 0
         _RubberBottom.Visible = False
         Me.Parent.Controls.Add(_RubberBottom)
@@ -988,9 +988,9 @@ Partial Public Class BorderContainer
         Dim ip As Drawing.RectangleF
         Dim ew As Integer
 
-        If _BorderDetails.HeaderDetails.ShowActivationMenu Then ButtonWidth += 17 + _BorderDetails.HeaderDetails.ButtonGap
-        If _BorderDetails.HeaderDetails.ShowClose Then ButtonWidth += 17 + _BorderDetails.HeaderDetails.ButtonGap
-        If _BorderDetails.HeaderDetails.ShowCollapse Then ButtonWidth += 17 + _BorderDetails.HeaderDetails.ButtonGap
+        If _BorderDetails.HeaderDetails.ShowActivationMenu Then ButtonWidth += BUTTON_WIDTH + _BorderDetails.HeaderDetails.ButtonGap
+        If _BorderDetails.HeaderDetails.ShowClose Then ButtonWidth += BUTTON_WIDTH + _BorderDetails.HeaderDetails.ButtonGap
+        If _BorderDetails.HeaderDetails.ShowCollapse Then ButtonWidth += BUTTON_WIDTH + _BorderDetails.HeaderDetails.ButtonGap
 
         If _HidePosition = ResizePosition.Horizontal Then
             If Not IsNothing(_HeaderImage) Then
@@ -1550,12 +1550,12 @@ Partial Public Class BorderContainer
 
         If _CloseMouseOver Then
             If _CloseMouseDown Then
-                e.Graphics.DrawImage(_HeaderButtonIcons.Images.Item(CLOSE_DOWN_IMG), 0, 0, 17, BUTTON_HEIGHT)
+                e.Graphics.DrawImage(_HeaderButtonIcons.Images.Item(CLOSE_DOWN_IMG), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
             Else
-                e.Graphics.DrawImage(_HeaderButtonIcons.Images.Item(CLOSE_OVER_IMG), 0, 0, 17, BUTTON_HEIGHT)
+                e.Graphics.DrawImage(_HeaderButtonIcons.Images.Item(CLOSE_OVER_IMG), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
             End If
         Else
-            e.Graphics.DrawImage(_HeaderButtonIcons.Images.Item(CLOSE_NORMAL_IMG), 0, 0, 17, BUTTON_HEIGHT)
+            e.Graphics.DrawImage(_HeaderButtonIcons.Images.Item(CLOSE_NORMAL_IMG), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
         End If
     End Sub
 #End Region
@@ -1643,13 +1643,13 @@ Partial Public Class BorderContainer
 
         If _CollapseMouseOver Then
             If _CollapseMouseDown Then
-                e.Graphics.DrawImage(_HeaderButtonIcons.Images.Item(2 + _CollapseImageOffset), 0, 0, 17, BUTTON_HEIGHT)
+                e.Graphics.DrawImage(_HeaderButtonIcons.Images.Item(2 + _CollapseImageOffset), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
             Else
-                e.Graphics.DrawImage(_HeaderButtonIcons.Images.Item(1 + _CollapseImageOffset), 0, 0, 17, BUTTON_HEIGHT)
+                e.Graphics.DrawImage(_HeaderButtonIcons.Images.Item(1 + _CollapseImageOffset), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
             End If
         Else
             Try
-                e.Graphics.DrawImage(_HeaderButtonIcons.Images.Item(0 + _CollapseImageOffset), 0, 0, 17, BUTTON_HEIGHT)
+                e.Graphics.DrawImage(_HeaderButtonIcons.Images.Item(0 + _CollapseImageOffset), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
             Catch ex As Exception
                 MsgBox("Num Images:" + _HeaderButtonIcons.Images.Count.ToString)
             End Try
@@ -1710,12 +1710,12 @@ Partial Public Class BorderContainer
 
         If _ActivationMouseOver Then
             If _ActivationMouseDown Then
-                e.Graphics.DrawImage(_HeaderButtonIcons.Images.Item(Activation_DOWN_IMG), 0, 0, 17, BUTTON_HEIGHT)
+                e.Graphics.DrawImage(_HeaderButtonIcons.Images.Item(Activation_DOWN_IMG), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
             Else
-                e.Graphics.DrawImage(_HeaderButtonIcons.Images.Item(Activation_OVER_IMG), 0, 0, 17, BUTTON_HEIGHT)
+                e.Graphics.DrawImage(_HeaderButtonIcons.Images.Item(Activation_OVER_IMG), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
             End If
         Else
-            e.Graphics.DrawImage(_HeaderButtonIcons.Images.Item(Activation_NORMAL_IMG), 0, 0, 17, BUTTON_HEIGHT)
+            e.Graphics.DrawImage(_HeaderButtonIcons.Images.Item(Activation_NORMAL_IMG), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
         End If
     End Sub
 
@@ -1915,13 +1915,13 @@ Partial Public Class BorderContainer
         If X < 0 Then X = 0
         If Y < 0 Then Y = 0
 
-        RubberLeftRec = New Rectangle(X, Y, 4, RubberHeight)
+        RubberLeftRec = New Rectangle(X, Y, _RubberSize, RubberHeight)
         _RubberLeft.Bounds = RubberLeftRec
-        RubberTopRec = New Rectangle(X, Y, RubberWidth, 4)
+        RubberTopRec = New Rectangle(X, Y, RubberWidth, _RubberSize)
         _RubberTop.Bounds = RubberTopRec
-        RubberBottomRec = New Rectangle(X, Y + (RubberHeight - 4), RubberWidth, 4)
+        RubberBottomRec = New Rectangle(X, Y + (RubberHeight - _RubberSize), RubberWidth, _RubberSize)
         _RubberBottom.Bounds = RubberBottomRec
-        RubberRightRec = New Rectangle(X + (RubberWidth - 4), Y, 4, RubberHeight)
+        RubberRightRec = New Rectangle(X + (RubberWidth - _RubberSize), Y, _RubberSize, RubberHeight)
         _RubberRight.Bounds = RubberRightRec
 
         If Not _RubberLeft.Visible Then
@@ -1987,7 +1987,7 @@ Partial Public Class BorderContainer
 
         br.X = 0
         br.Y = 0
-        br.Height = 4
+        br.Height = _RubberSize
         br.Width = _RubberTop.Width
         e.Graphics.FillRectangle(_RubberBrush, br)
         br = Nothing
@@ -2002,7 +2002,7 @@ Partial Public Class BorderContainer
         br.X = 0
         br.Y = 0
         br.Height = _RubberLeft.Height
-        br.Width = 4
+        br.Width = _RubberSize
         e.Graphics.FillRectangle(_RubberBrush, br)
         br = Nothing
     End Sub
@@ -2013,7 +2013,7 @@ Partial Public Class BorderContainer
         br.X = 0
         br.Y = 0
         br.Height = _RubberRight.Height
-        br.Width = 4
+        br.Width = _RubberSize
         e.Graphics.FillRectangle(_RubberBrush, br)
         br = Nothing
     End Sub
@@ -2023,7 +2023,7 @@ Partial Public Class BorderContainer
 
         br.X = 0
         br.Y = 0
-        br.Height = 4
+        br.Height = _RubberSize
         br.Width = _RubberBottom.Width
         e.Graphics.FillRectangle(_RubberBrush, br)
         br = Nothing

@@ -964,16 +964,16 @@ Public Class BorderForm
 #Region "Outer Border"
     Private Sub PaintOuterBorder(ByVal e As PaintEventArgs)
         If _BorderDetails.BorderLines.ShowTopOutLine Then
-            e.Graphics.DrawLine(_BorderPen, 0, 0, 0 + _PWidth, 0)
+            e.Graphics.DrawLine(_BorderPen, _PLeft, _PTop, _PLeft + _PWidth, _PTop)
         End If
         If _BorderDetails.BorderLines.ShowLeftOutLine Then
-            e.Graphics.DrawLine(_BorderPen, 0, 0, 0, 0 + _PHeight)
+            e.Graphics.DrawLine(_BorderPen, _PLeft, _PTop, _PLeft, _PTop + _PHeight)
         End If
         If _BorderDetails.BorderLines.ShowRightOutLine Then
-            e.Graphics.DrawLine(_BorderPen, 0 + _PWidth, 0, 0 + _PWidth, 0 + _PHeight)
+            e.Graphics.DrawLine(_BorderPen, _PLeft + _PWidth, _PTop, _PLeft + _PWidth, _PTop + _PHeight)
         End If
         If _BorderDetails.BorderLines.ShowBottomOutLine Then
-            e.Graphics.DrawLine(_BorderPen, 0, 0 + _PHeight, 0 + _PWidth, 0 + _PHeight)
+            e.Graphics.DrawLine(_BorderPen, _PLeft, _PTop + _PHeight, _PLeft + _PWidth, _PTop + _PHeight)
         End If
     End Sub
 #End Region
@@ -1027,12 +1027,12 @@ Public Class BorderForm
         ' pointer leaves, the normal image is drawn even if the button is still held.
         If _CloseMouseOver Then
             If _CloseMouseDown Then
-                e.Graphics.DrawImage(_HeaderButtonIcons.Images(CLOSE_DOWN_IMG), 0, 0, 17, 19)
+                e.Graphics.DrawImage(_HeaderButtonIcons.Images(CLOSE_DOWN_IMG), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
             Else
-                e.Graphics.DrawImage(_HeaderButtonIcons.Images(CLOSE_OVER_IMG), 0, 0, 17, 19)
+                e.Graphics.DrawImage(_HeaderButtonIcons.Images(CLOSE_OVER_IMG), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
             End If
         Else
-            e.Graphics.DrawImage(_HeaderButtonIcons.Images(CLOSE_NORMAL_IMG), 0, 0, 17, 19)
+            e.Graphics.DrawImage(_HeaderButtonIcons.Images(CLOSE_NORMAL_IMG), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
         End If
     End Sub
 
@@ -1091,12 +1091,12 @@ Public Class BorderForm
         If WindowState = FormWindowState.Maximized Then _offset = 6
         If _MaxMouseOver Then
             If _MaxMouseDown Then
-                e.Graphics.DrawImage(_HeaderButtonIcons.Images(MAX_DOWN_IMG + _offset), 0, 0, 17, 19)
+                e.Graphics.DrawImage(_HeaderButtonIcons.Images(MAX_DOWN_IMG + _offset), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
             Else
-                e.Graphics.DrawImage(_HeaderButtonIcons.Images(MAX_OVER_IMG + _offset), 0, 0, 17, 19)
+                e.Graphics.DrawImage(_HeaderButtonIcons.Images(MAX_OVER_IMG + _offset), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
             End If
         Else
-            e.Graphics.DrawImage(_HeaderButtonIcons.Images(MAX_NORMAL_IMG + _offset), 0, 0, 17, 19)
+            e.Graphics.DrawImage(_HeaderButtonIcons.Images(MAX_NORMAL_IMG + _offset), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
         End If
     End Sub
 
@@ -1146,12 +1146,12 @@ Public Class BorderForm
 
         If _MinMouseOver Then
             If _MinMouseDown Then
-                e.Graphics.DrawImage(_HeaderButtonIcons.Images(MIN_DOWN_IMG), 0, 0, 17, 19)
+                e.Graphics.DrawImage(_HeaderButtonIcons.Images(MIN_DOWN_IMG), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
             Else
-                e.Graphics.DrawImage(_HeaderButtonIcons.Images(MIN_OVER_IMG), 0, 0, 17, 19)
+                e.Graphics.DrawImage(_HeaderButtonIcons.Images(MIN_OVER_IMG), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
             End If
         Else
-            e.Graphics.DrawImage(_HeaderButtonIcons.Images(MIN_NORMAL_IMG), 0, 0, 17, 19)
+            e.Graphics.DrawImage(_HeaderButtonIcons.Images(MIN_NORMAL_IMG), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
         End If
     End Sub
 
@@ -1205,12 +1205,12 @@ Public Class BorderForm
         End If
         If _ActivationMouseOver Then
             If _ActivationMouseDown Then
-                e.Graphics.DrawImage(_HeaderButtonIcons.Images(Activation_DOWN_IMG), 0, 0, 17, 19)
+                e.Graphics.DrawImage(_HeaderButtonIcons.Images(Activation_DOWN_IMG), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
             Else
-                e.Graphics.DrawImage(_HeaderButtonIcons.Images(Activation_OVER_IMG), 0, 0, 17, 19)
+                e.Graphics.DrawImage(_HeaderButtonIcons.Images(Activation_OVER_IMG), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
             End If
         Else
-            e.Graphics.DrawImage(_HeaderButtonIcons.Images(Activation_NORMAL_IMG), 0, 0, 17, 19)
+            e.Graphics.DrawImage(_HeaderButtonIcons.Images(Activation_NORMAL_IMG), 0, 0, BUTTON_WIDTH, BUTTON_HEIGHT)
         End If
     End Sub
 #End Region
