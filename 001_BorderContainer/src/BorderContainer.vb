@@ -923,33 +923,33 @@ Partial Public Class BorderContainer
 
                 If _BorderDetails.BorderLines.InnerPanelShowLeft Then
                     br.X = 0
-                    br.Y = CType(_PHeadHeight, Single)
-                    br.Width = CType(_BorderDetails.InnerBorderWidth, Single)
-                    br.Height = CType(Me.Height - _PHeadHeight, Single)
+                    br.Y = _PHeadHeight
+                    br.Width = _BorderDetails.InnerBorderWidth
+                    br.Height = Me.Height - _PHeadHeight
                     If _BorderDetails.BorderLines.ShowLeftOutLine Then br.X += 1
                     e.Graphics.FillRectangle(sb, br)
                 End If
                 If _BorderDetails.BorderLines.InnerPanelShowBottom Then
                     br.X = 0
-                    br.Y = CType(Me.Height - _BorderDetails.InnerBorderWidth, Single)
-                    br.Width = CType(Me.Width + 1, Single)
-                    br.Height = CType(_BorderDetails.InnerBorderWidth, Single)
+                    br.Y = Me.Height - _BorderDetails.InnerBorderWidth
+                    br.Width = Me.Width + 1
+                    br.Height = _BorderDetails.InnerBorderWidth
                     If _BorderDetails.BorderLines.ShowBottomOutLine Then br.Y -= 1
                     e.Graphics.FillRectangle(sb, br)
                 End If
                 If _BorderDetails.BorderLines.InnerPanelShowRight Then
-                    br.X = CType(_PWidth - _BorderDetails.InnerBorderWidth + 1, Single)
-                    br.Y = CType(_PHeadHeight, Single)
-                    br.Width = CType(_BorderDetails.InnerBorderWidth, Single)
-                    br.Height = CType(Me.Height - _BorderDetails.InnerBorderWidth, Single)
+                    br.X = _PWidth - _BorderDetails.InnerBorderWidth + 1
+                    br.Y = _PHeadHeight
+                    br.Width = _BorderDetails.InnerBorderWidth
+                    br.Height = Me.Height - _BorderDetails.InnerBorderWidth
                     If _BorderDetails.BorderLines.ShowRightOutLine Then br.X -= 1
                     e.Graphics.FillRectangle(sb, br)
                 End If
                 If _BorderDetails.BorderLines.InnerPanelShowTop And Not (_BorderDetails.DisplayHeader) Then
                     br.X = 1
                     If _BorderDetails.BorderLines.ShowTopOutLine Then br.Y = 1 Else br.Y = 0
-                    br.Width = CType(Me.Width + 1, Single)
-                    br.Height = CType(_BorderDetails.InnerBorderWidth, Single)
+                    br.Width = Me.Width + 1
+                    br.Height = _BorderDetails.InnerBorderWidth
                     e.Graphics.FillRectangle(sb, br)
                 End If
                 br = Nothing
@@ -968,9 +968,9 @@ Partial Public Class BorderContainer
 
                     If _BorderDetails.BorderLines.InnerPanelShowBottom Then
                         br.X = 0
-                        br.Y = CType(Me.Height - _BorderDetails.InnerBorderWidth - 1, Single)
-                        br.Width = CType(_PWidth + 1, Single)
-                        br.Height = CType(_BorderDetails.InnerBorderWidth + 1, Single)
+                        br.Y = Me.Height - _BorderDetails.InnerBorderWidth - 1
+                        br.Width = _PWidth + 1
+                        br.Height = _BorderDetails.InnerBorderWidth + 1
                         e.Graphics.FillRectangle(sb, br)
                     End If
                 End If
@@ -1141,8 +1141,8 @@ Partial Public Class BorderContainer
             Else
                 ts.FormatFlags = StringFormatFlags.NoWrap
 
-                tr.X = CType(_BorderDetails.InnerBorderWidth, Single)
-                tr.Y = CType(0, Single)
+                tr.X = _BorderDetails.InnerBorderWidth
+                tr.Y = 0
                 ' Fonts larger than 8 pt are moved down 2 px.
                 If Me.Font.Size > 8 Then tr.Y += 2
                 tr.Width -= ButtonWidth
@@ -1485,7 +1485,7 @@ Partial Public Class BorderContainer
         If Not Status Then
             _ContainerControls.Clear()
             For Each ctl As Control In Me.Controls
-                Dim ctlname As String = ctl.Name.ToString.ToLower
+                Dim ctlname As String = ctl.Name.ToLower
                 ' Names are lower-cased first, so any name starting "_bc" in any case is skipped
                 ' and the header buttons stay under this control's own handling.
                 If Not Mid(ctlname, 1, 3) = "_bc" Then

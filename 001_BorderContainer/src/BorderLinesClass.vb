@@ -51,8 +51,8 @@ Public Class BorderLinesClass
                 _blShowBottomOutLine = True
                 _blShowLeftOutLine = True
             Else
-                _blShowAllOutlines = CBool(_blShowTopOutLine And _blShowRightOutLine _
-                    And _blShowBottomOutLine And _blShowLeftOutLine)
+                _blShowAllOutlines = _blShowTopOutLine And _blShowRightOutLine _
+                    And _blShowBottomOutLine And _blShowLeftOutLine
             End If
 
             RaiseEvent BorderLinesChanged()
@@ -158,9 +158,9 @@ Public Class BorderLinesClass
                 _blInnerPanelShowRight = True
                 _blInnerPanelShowBottom = True
             Else
-                _blInnerPanelShowAll = CBool(_blInnerPanelShowTop _
+                _blInnerPanelShowAll = _blInnerPanelShowTop _
                     And _blInnerPanelShowLeft And _blInnerPanelShowRight _
-                    And _blInnerPanelShowBottom)
+                    And _blInnerPanelShowBottom
 
             End If
 
@@ -235,8 +235,8 @@ Public Class BorderLinesClass
     ''' changes and before BorderLinesChanged is raised.
     ''' </summary>
     Private Sub SetShowAllInnerPanels()
-        If CBool(_blInnerPanelShowTop And _blInnerPanelShowRight _
-                And _blInnerPanelShowBottom And _blInnerPanelShowLeft) _
+        If _blInnerPanelShowTop And _blInnerPanelShowRight _
+                And _blInnerPanelShowBottom And _blInnerPanelShowLeft _
             Then
             _blInnerPanelShowAll = True
         Else
@@ -250,8 +250,8 @@ Public Class BorderLinesClass
     ''' changes and before BorderLinesChanged is raised.
     ''' </summary>
     Private Sub SetShowAll()
-        If CBool(_blShowTopOutLine And _blShowRightOutLine _
-            And _blShowBottomOutLine And _blShowLeftOutLine) _
+        If _blShowTopOutLine And _blShowRightOutLine _
+            And _blShowBottomOutLine And _blShowLeftOutLine _
             Then
             _blShowAllOutlines = True
         Else
