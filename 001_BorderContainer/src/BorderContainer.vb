@@ -733,13 +733,11 @@ Partial Public Class BorderContainer
             Else
                 ' When collapsed, the header is filled with the solid end colour and both corners
                 ' are rounded, whatever the dock side.
-                Dim r1 As Integer = 0
-                Dim r2 As Integer = 0
-                Dim r3 As New Rectangle(r1, r2, Me.Bounds.Width, _PHeadHeight)
+                Dim hb As New Rectangle(0, 0, Me.Bounds.Width, _PHeadHeight)
                 Dim sb As New SolidBrush(_HeaderColorEnd)
 
-                If _BorderDetails.HeaderDetails.RoundedCorners Then r3.X += _BorderDetails.HeaderDetails.RoundSize : r3.Width -= _BorderDetails.HeaderDetails.RoundSize * 2
-                e.Graphics.FillRectangle(sb, r3)
+                If _BorderDetails.HeaderDetails.RoundedCorners Then hb.X += _BorderDetails.HeaderDetails.RoundSize : hb.Width -= _BorderDetails.HeaderDetails.RoundSize * 2
+                e.Graphics.FillRectangle(sb, hb)
 
                 If _BorderDetails.HeaderDetails.RoundedCorners Then
                     e.Graphics.FillPie(sb, LeftPie, 180, 90)
@@ -756,7 +754,7 @@ Partial Public Class BorderContainer
                 End If
 
                 sb.Dispose() : sb = Nothing
-                r3 = Nothing
+                hb = Nothing
             End If
 
             ' bwidth starts at ButtonOffset, and PaintHeaderImage adds the reserved button widths
@@ -785,7 +783,6 @@ Partial Public Class BorderContainer
     ''' </summary>
     Private Sub PaintClientArea(ByVal e As System.Windows.Forms.PaintEventArgs)
         Dim cp As New Rectangle(0, 0, Me.Width, Me.Height)
-        Dim cb As Rectangle
         Dim ColorBend As Drawing2D.ColorBlend
         Dim lgm As Drawing2D.LinearGradientMode
         Dim lgb As Drawing2D.LinearGradientBrush
@@ -816,7 +813,6 @@ Partial Public Class BorderContainer
                 ' The cast relies on GradientModeType sharing numeric values with
                 ' LinearGradientMode.
                 lgm = CType(_BorderDetails.bgGradientMode, System.Drawing.Drawing2D.LinearGradientMode)
-                cb = New Rectangle(0, 0, Me.Bounds.Width, Me.Bounds.Height)
 
                 ' InterpolationColors, set below, overrides the two colours given here. The blend
                 ' runs from Begin at 0 to Center at bgGradientPercentage / 100 (50 gives 0.5) to
@@ -851,7 +847,6 @@ Partial Public Class BorderContainer
     ''' </summary>
     Private Sub PaintHeaderBackground(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal LeftPie As Rectangle, ByVal RightPie As Rectangle)
         Dim hb As New Rectangle(0, 0, Me.Bounds.Width, _PHeadHeight)
-        Dim cb As Rectangle
         Dim ColorBend As Drawing2D.ColorBlend
         Dim lgm As Drawing2D.LinearGradientMode
         Dim lgb As Drawing2D.LinearGradientBrush
@@ -860,7 +855,6 @@ Partial Public Class BorderContainer
 
             If hb.Height > 0 And hb.Width > 0 Then
                 lgm = CType(_BorderDetails.HeaderDetails.bgGradientMode, System.Drawing.Drawing2D.LinearGradientMode)
-                cb = New Rectangle(0, 0, Me.Bounds.Width, Me.Bounds.Height)
                 lgb = New Drawing2D.LinearGradientBrush(hb, _HeaderColorEnd, _HeaderColorEnd, lgm)
 
                 ColorBend = New Drawing2D.ColorBlend(3)
@@ -1185,15 +1179,8 @@ Partial Public Class BorderContainer
                     e.Graphics.DrawLine(_BorderPen, _bcCollapse.Left - 3, _PTop, _bcCollapse.Left - 3, _PTop + _PHeadHeight)
                 Case DockStyle.Left, DockStyle.Right
                     e.Graphics.DrawLine(_BorderPen, _PLeft, _PTop + _PHeadHeight, _PLeft + _PWidth, _PTop + _PHeadHeight)
-                    Dim LineTop As Integer = 0
-                    Dim LineLeft As Integer = 0
-                    Dim LineHeight As Integer = 0
-                    Dim LineWidth As Integer = 0
-                    LineTop = 0
-                    LineHeight = _PHeight - _BorderDetails.InnerBorderWidth
-                    LineLeft = _PLeft + _PWidth
-                    LineWidth = LineHeight
-                    e.Graphics.DrawLine(_BorderPen, LineTop, LineHeight, LineLeft, LineWidth)
+                    Dim LineY As Integer = _PHeight - _BorderDetails.InnerBorderWidth
+                    e.Graphics.DrawLine(_BorderPen, _PLeft, LineY, _PLeft + _PWidth, LineY)
             End Select
         Else
             ' When open, the inner frame is the separator under the header plus the left, right
@@ -1393,8 +1380,7 @@ Partial Public Class BorderContainer
             _CollapseToggle = True
             _bcClose.Visible = False
 
-            Dim btmp As New Rectangle
-            btmp = Me.Bounds
+            Dim btmp As Rectangle = Me.Bounds
 
             Select Case Me.Dock
                 Case DockStyle.Bottom

@@ -557,7 +557,6 @@ Public Class BorderForm
         ' brush's own two colours.
         If _BorderDetails.bgGradientMode <> bfBorderDetClass.GradientModeType.None Then
             Dim _GradMode As System.Drawing.Drawing2D.LinearGradientMode = _BorderDetails.bgGradientMode
-            Dim rect As New Rectangle(0, 0, Me.Bounds.Width, Me.Bounds.Height)
             Dim brush As New System.Drawing.Drawing2D.LinearGradientBrush(NewRect, _BGColorEnd, _BGColorEnd, _GradMode)
             Dim interpolationColors As New System.Drawing.Drawing2D.ColorBlend(3)
             interpolationColors.Positions(0) = 0.0F
@@ -570,7 +569,6 @@ Public Class BorderForm
             brush.InterpolationColors = interpolationColors
             e.Graphics.FillRectangle(brush, NewRect)
             interpolationColors = Nothing
-            _GradMode = System.Drawing.Drawing2D.LinearGradientMode.Horizontal
             brush.Dispose()
             brush = Nothing
         Else
@@ -591,7 +589,6 @@ Public Class BorderForm
             ' so a zero header height skips the gradient fill.
             If NewRect.Height > 0 And NewRect.Width > 0 Then
                 Dim _GradMode As System.Drawing.Drawing2D.LinearGradientMode = _BorderDetails.HeaderDetails.bgGradientMode
-                Dim rect As New Rectangle(0, 0, Me.Bounds.Width, Me.Bounds.Height)
                 Dim brush As New System.Drawing.Drawing2D.LinearGradientBrush(NewRect, _HeaderColorEnd, _HeaderColorEnd, _GradMode)
                 Dim interpolationColors As New System.Drawing.Drawing2D.ColorBlend(3)
                 interpolationColors.Positions(0) = 0.0F
@@ -604,7 +601,6 @@ Public Class BorderForm
                 brush.InterpolationColors = interpolationColors
                 e.Graphics.FillRectangle(brush, NewRect)
                 interpolationColors = Nothing
-                _GradMode = System.Drawing.Drawing2D.LinearGradientMode.Horizontal
                 brush.Dispose()
                 brush = Nothing
             End If
