@@ -1256,28 +1256,25 @@ Partial Public Class BorderContainer
         bp = Nothing
     End Sub
 
-    ''' <summary>
-    ''' Here tr and tb hold the y coordinate and tt holds the right x.
-    ''' </summary>
     Private Sub PaintBottomInnerLine(ByVal e As System.Windows.Forms.PaintEventArgs)
         Dim bp As New Pen(ColorUtilities.GetColor(_BorderDetails.BorderColor))
         Dim tl As Integer = 0
-        Dim tr As Integer = _PHeight
-        Dim tt As Integer = _PLeft + _PWidth
-        Dim tb As Integer = tr
+        Dim tt As Integer = _PHeight
+        Dim tr As Integer = _PLeft + _PWidth
+        Dim tb As Integer = tt
 
-        If _BorderDetails.BorderLines.ShowBottomOutLine Then tr -= 1
-        If _BorderDetails.BorderLines.InnerPanelShowBottom Then tr -= _BorderDetails.InnerBorderWidth
+        If _BorderDetails.BorderLines.ShowBottomOutLine Then tt -= 1
+        If _BorderDetails.BorderLines.InnerPanelShowBottom Then tt -= _BorderDetails.InnerBorderWidth
 
-        tb = tr
+        tb = tt
 
         If _BorderDetails.BorderLines.ShowLeftOutLine Then tl += 1
         If _BorderDetails.BorderLines.InnerPanelShowLeft Then tl += _BorderDetails.InnerBorderWidth
 
-        If _BorderDetails.BorderLines.ShowRightOutLine Then tt -= 1
-        If _BorderDetails.BorderLines.InnerPanelShowRight Then tt -= _BorderDetails.InnerBorderWidth
+        If _BorderDetails.BorderLines.ShowRightOutLine Then tr -= 1
+        If _BorderDetails.BorderLines.InnerPanelShowRight Then tr -= _BorderDetails.InnerBorderWidth
 
-        e.Graphics.DrawLine(bp, tl, tr, tt, tb)
+        e.Graphics.DrawLine(bp, tl, tt, tr, tb)
         bp.Dispose()
         bp = Nothing
     End Sub
