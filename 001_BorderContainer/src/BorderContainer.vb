@@ -1673,7 +1673,7 @@ Partial Public Class BorderContainer
     Private Sub _bcActivation_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles _bcActivation.MouseUp
         _ActivationMouseDown = False : _bcActivation.Refresh()
         If _BorderDetails.HeaderDetails.ShowActivationMenu Then
-            If _BorderDetails.HeaderDetails.ShowActivationMenu Then _BorderDetails.HeaderDetails.ActivationMenu.Show(_bcActivation, New Point(0, _bcActivation.Height - 1))
+            _BorderDetails.HeaderDetails.ActivationMenu.Show(_bcActivation, New Point(0, _bcActivation.Height - 1))
             Dim CleanArgs As New MouseEventArgs(e.Button, e.Clicks, e.X + _bcActivation.Left, e.Y + _bcActivation.Top, e.Delta)
             RaiseEvent ActivationClicked(sender, CleanArgs)
         End If

@@ -1179,10 +1179,8 @@ Public Class BorderForm
         _ActivationMouseDown = False
         _bcActivation.Refresh()
         If _BorderDetails.HeaderDetails.ShowActivationMenu Then
-            If _BorderDetails.HeaderDetails.ShowActivationMenu Then
-                ' The menu opens just under the button, overlapping it by one pixel.
-                _BorderDetails.HeaderDetails.ActivationMenu.Show(_bcActivation, New Point(0, _bcActivation.Height - 1))
-            End If
+            ' The menu opens just under the button, overlapping it by one pixel.
+            _BorderDetails.HeaderDetails.ActivationMenu.Show(_bcActivation, New Point(0, _bcActivation.Height - 1))
             ' Coordinates are moved from the button into form client coordinates, so e.X 5 on a
             ' button at Left 250 becomes 255. The event is raised on release of any mouse button
             ' while the menu is enabled.
